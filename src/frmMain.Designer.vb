@@ -208,7 +208,6 @@ Partial Class frmMain
         'optActionRemove
         '
         Me.optActionRemove.AutoSize = True
-        Me.optActionRemove.Enabled = False
         Me.optActionRemove.Location = New System.Drawing.Point(0, 25)
         Me.optActionRemove.Name = "optActionRemove"
         Me.optActionRemove.Size = New System.Drawing.Size(300, 16)

@@ -40,10 +40,10 @@ Public Class frmMain
         'winフォルダの取得
         Try
             vWinRoot = System.Environment.GetEnvironmentVariable("windir")
-            If vWinRoot.Length < 1 Then
+            If Len(vWinRoot) < 1 Then
                 vWinRoot = System.Environment.GetEnvironmentVariable("SystemRoot") '環境変数windirが取得できない場合のバックアッププラン
             End If
-            vResult = (vWinRoot.Length > 1)
+            vResult = (Len(vWinRoot) > 1)
             If Not vResult Then
                 MessageBox.Show("Windows システムルートパスが取得できません。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
@@ -135,6 +135,7 @@ Public Class frmMain
         Dim vUserName As String
         Dim vPassword As String
         Dim vServerName As String
+        Dim vConnectString As String
         ' The list holds folder names only, so the tool path is rebuilt from mFrameworkRoot. The
         ' file is checked again because it may have been removed since Load.
         vToolPath = Path.Combine(Path.Combine(mFrameworkRoot, cmbVersion.SelectedItem.ToString), cToolExeName)
@@ -145,15 +146,22 @@ Public Class frmMain
 
         '接続先の確認
         vServerName = txtServe.Text.Trim()
-        If vServerName.Length < 1 Then
+        If optConnectPart.Checked And vServerName.Length < 1 Then
             MessageBox.Show("サーバー名を入力してください。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             txtServe.Focus()
             Exit Sub
         End If
 
+        vConnectString = txtConnectString.Text.Trim()
+        If optConnectStringSet.Checked And vConnectString.Length < 1 Then
+            MessageBox.Show("接続文字列を入力してください。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            txtConnectString.Focus()
+            Exit Sub
+        End If
+
         ' The designer leaves both sign-in options unchecked, so one must be chosen before
         ' running.
-        If optWayConnectWin.Checked = False And optWayConnectSQL.Checked = False Then
+        If optConnectPart.Checked And optWayConnectWin.Checked = False And optWayConnectSQL.Checked = False Then
             MessageBox.Show("認証方法を選択してください。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -162,7 +170,7 @@ Public Class frmMain
         ' authentication.
         vUserName = Nothing
         vPassword = Nothing
-        If optWayConnectSQL.Checked Then
+        If optConnectPart.Checked And optWayConnectSQL.Checked Then
             vUserName = txtUser.Text.Trim()
             If vUserName.Length < 1 Then
                 MessageBox.Show("ユーザー名を入力してください。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -227,10 +235,11 @@ Public Class frmMain
         pWakeApplicationInfo.Arguments = String.Empty
 
         'パラメーターの設定
-        pWakeApplicationInfo.Arguments &= " -S " & QuoteArgument(vServerName)
-        '↑この取得から接続タイプの設定は [接続パラメーターをそれぞれ指定する] =false の場合は不要だが処理的には記載してあっても別段問題はない。
-
-        If optWayConnectWin.Checked Then
+        If optConnectPart.Checked Then pWakeApplicationInfo.Arguments &= " -S " & QuoteArgument(vServerName)
+        ' -C passes the connection string in place of -S and the sign-in flags.
+        If optConnectStringSet.Checked Then
+            pWakeApplicationInfo.Arguments &= " -C " & QuoteArgument(vConnectString)
+        ElseIf optWayConnectWin.Checked Then
             ' -E uses Windows authentication in place of -U and -P.
             pWakeApplicationInfo.Arguments &= " -E"
         Else
