@@ -179,7 +179,7 @@ Public Class frmMain
             End If
 
             ' An empty password is allowed after confirmation, and it is then passed as "".
-            vPassword = txtPassword.Text.Trim()
+            vPassword = txtPassword.Text
             If vPassword.Length < 1 Then
                 If MessageBox.Show("パスワードが入力されていません。" & vbCrLf & _
                                    "このまま続行して宜しいですか？", _
@@ -271,11 +271,14 @@ Public Class frmMain
         '実行
         Dim vTools As Process = Nothing
         Dim vProcessResult As Boolean = True
+        Dim vOutput As String = Nothing
         '
         Try
             vTools = Process.Start(pWakeApplicationInfo)
+            ' The output is read to its end before waiting, so a full pipe cannot stop the tool.
             ' This blocks the UI thread until the tool exits. The exit code is not read, so
             ' vProcessResult only means that starting and waiting did not throw.
+            vOutput = vTools.StandardOutput.ReadToEnd()
             vTools.WaitForExit()
 
         Catch ex As Exception
@@ -294,10 +297,11 @@ Public Class frmMain
         End Try
 
 
-        ' The tool's own result is not checked, so the message asks the user to confirm it.
+        ' The tool's own result is not checked, so the message shows its output and asks the
+        ' user to confirm it.
         If vProcessResult Then
             MessageBox.Show("処理を実行しました。" & vbCrLf & _
-                            "処理結果を確認してください。", _
+                            "処理結果を確認してください。" & vbCrLf & vbCrLf & vOutput, _
                             Me.Text, _
                             MessageBoxButtons.OK, _
                             MessageBoxIcon.Information)

@@ -5,6 +5,7 @@ Public Class frmMainTests
 
     Private mRoot As String
     Private mForm As frmMain
+    Private mMessage As String
 
     <SetUp>
     Public Sub SetUp()
@@ -37,7 +38,8 @@ Public Class frmMainTests
         vOption.Checked = True
     End Sub
 
-    ' Runs the action while a timer answers each message box it shows; returns how many there were.
+    ' Runs the action while a timer answers each message box it shows; returns how many there were
+    ' and keeps the last one's text, which Mono's message box holds in msgbox_text.
     Private Function Answering(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As Integer
         Dim vSeen As New List(Of Form)
         Using vTimer As New Timer With {.Interval = 50}
@@ -46,6 +48,7 @@ Public Class frmMainTests
                     For Each vBox As Form In Application.OpenForms
                         If vBox IsNot mForm And vBox.Visible And Not vSeen.Contains(vBox) Then
                             vSeen.Add(vBox)
+                            mMessage = vBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(vBox)
                             vBox.DialogResult = answer
                             Exit For
                         End If
@@ -125,6 +128,7 @@ Public Class frmMainTests
         Choose("optDBTemp")
         Assert.That(Execute(), [Is].EqualTo(1))
         Assert.That(LogLines(), [Is].EqualTo({"Session state added to tempdb on server .\SQL ""A"" 1 with Windows authentication."}))
+        Assert.That(mMessage, Does.EndWith(LogLines()(0) & Environment.NewLine))
     End Sub
 
     <Test>
