@@ -255,7 +255,7 @@ Public Class frmMain
         End If
 
         ' The -sstype value is t, p or c. Only c takes -d, which is why a database name is
-        ' required at 622 only for the custom option.
+        ' required above only for the custom option.
         pWakeApplicationInfo.Arguments &= " -sstype"
         If optDBTemp.Checked Then
             pWakeApplicationInfo.Arguments &= " t"
