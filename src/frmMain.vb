@@ -94,15 +94,15 @@ Public Class frmMain
 
         If vResult Then
             Dim vIndex2 As Integer
-            Dim vStringVersio As String
+            Dim vStringVersion As String
 
             '初期表示値設定
             cmbVersion.SelectedIndex = -1
 
             'アセンブリがビルドされた時のフレームワークバージョンを取得
-            vStringVersio = System.Reflection.Assembly.GetExecutingAssembly().ImageRuntimeVersion.ToLower()
+            vStringVersion = System.Reflection.Assembly.GetExecutingAssembly().ImageRuntimeVersion.ToLower()
             For vIndex2 = 0 To cmbVersion.Items.Count - 1
-                If cmbVersion.Items(vIndex2).ToString.ToLower().Equals(vStringVersio) Then
+                If cmbVersion.Items(vIndex2).ToString.ToLower().Equals(vStringVersion) Then
                     cmbVersion.SelectedIndex = vIndex2
                     Exit For
                 End If
