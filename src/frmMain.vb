@@ -368,10 +368,7 @@ Public Class frmMain
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub optConnect_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optConnectStringSet.CheckedChanged, optConnectPart.CheckedChanged
-        Dim vEnabled As Boolean
-
-        vEnabled = optConnectPart.Checked
-        lblServer.Enabled = vEnabled
+        lblServer.Enabled = optConnectPart.Checked
         txtServe.Enabled = lblServer.Enabled
         optWayConnectWin.Enabled = lblServer.Enabled
         optWayConnectSQL.Enabled = lblServer.Enabled
@@ -386,8 +383,7 @@ Public Class frmMain
         ' The two connection options exclude each other, so at most one of these Focus calls runs.
         If txtServe.Enabled Then txtServe.Focus()
 
-        vEnabled = optConnectStringSet.Checked
-        txtConnectString.Enabled = vEnabled
+        txtConnectString.Enabled = optConnectStringSet.Checked
         If txtConnectString.Enabled Then txtConnectString.Focus()
 
     End Sub
